@@ -51,6 +51,22 @@ Public Module FormDriver
         Return messages
     End Function
 
+    ''' <summary>
+    ''' Clicks About, reads the about box's caption, title and version, closes it with OK and
+    ''' checks that it closed.
+    ''' </summary>
+    Public Function ShowAbout(ByVal form As PackagerApplicationForm) As String
+        Dim about As PackagerApplicationAboutBox = Nothing
+        Dim shown As String = ""
+        WhileModal(AddressOf form.About_Button.PerformClick, Sub(box)
+                                                                 about = CType(box, PackagerApplicationAboutBox)
+                                                                 shown = about.Text + "|" + about.Title_Label.Text + "|" + about.Version_Label.Text
+                                                                 about.OK_Button.PerformClick()
+                                                             End Sub)
+        Assert.False(about.Visible)
+        Return shown
+    End Function
+
     Public Function NewFolder() As String
         Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
     End Function

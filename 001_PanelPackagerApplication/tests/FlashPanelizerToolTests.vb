@@ -40,15 +40,7 @@ Public Class FlashPanelizerToolTests
             Assert.False(form.SelectMMIDLL_Textbox.Enabled)
             Assert.False(form.SelectMMIDLL_Button.Enabled)
 
-            Dim about As PackagerApplicationAboutBox = Nothing
-            Dim shown As String = ""
-            WhileModal(AddressOf form.About_Button.PerformClick, Sub(box)
-                                                   about = CType(box, PackagerApplicationAboutBox)
-                                                   shown = about.Text + "|" + about.Title_Label.Text + "|" + about.Version_Label.Text
-                                                   about.OK_Button.PerformClick()
-                                               End Sub)
-            Assert.Equal("About Flash Panelizer Tool|Flash Panelizer Tool|Version 1.0.0.0", shown)
-            Assert.False(about.Visible)
+            Assert.Equal("About Flash Panelizer Tool|Flash Panelizer Tool|Version 1.0.0.0", ShowAbout(form))
         End Using
     End Sub
 

@@ -39,15 +39,7 @@ Public Class JavaPanelizerToolTests
             Assert.Equal(PartFolder + "\DefaultComponents\LargeLandscape.png", form.SelectLargeLandscapeBMP_Textbox.Text)
             Assert.Equal("HelloWorld", form.SelectAppName_Textbox.Text)
 
-            Dim about As PackagerApplicationAboutBox = Nothing
-            Dim shown As String = ""
-            WhileModal(AddressOf form.About_Button.PerformClick, Sub(box)
-                                                                     about = CType(box, PackagerApplicationAboutBox)
-                                                                     shown = about.Text + "|" + about.Title_Label.Text + "|" + about.Version_Label.Text
-                                                                     about.OK_Button.PerformClick()
-                                                                 End Sub)
-            Assert.Equal("About Java Panelizer Tool|Java Panelizer Tool|Version 1.0.0.0", shown)
-            Assert.False(about.Visible)
+            Assert.Equal("About Java Panelizer Tool|Java Panelizer Tool|Version 1.0.0.0", ShowAbout(form))
         End Using
     End Sub
 

@@ -40,7 +40,8 @@ Public Module FormDriver
     End Sub
 
     ''' <summary>
-    ''' Runs the action, answers every message box with the reply and returns their texts.
+    ''' Runs the action, answers every message box with the reply and returns their texts. Mono's
+    ''' message box keeps its text in the private field msgbox_text; its caption is Text.
     ''' </summary>
     Public Function Answer(ByVal action As Action, Optional ByVal reply As DialogResult = DialogResult.OK) As List(Of String)
         Dim messages As New List(Of String)

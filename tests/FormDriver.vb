@@ -9,11 +9,11 @@ Public Module FormDriver
     Public ReadOnly PartFolder As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
 
     ''' <summary>
-    ''' Creates the main window with the part's folder as the start folder and shows it, so Load
-    ''' fills in the defaults.
+    ''' Creates the main window with the part's folder, or the given one, as the start folder and
+    ''' shows it, so Load fills in the defaults.
     ''' </summary>
-    Public Function OpenForm() As PackagerApplicationForm
-        Environment.CurrentDirectory = PartFolder
+    Public Function OpenForm(Optional ByVal startFolder As String = Nothing) As PackagerApplicationForm
+        Environment.CurrentDirectory = If(startFolder, PartFolder)
         Dim form As New PackagerApplicationForm
         form.Show()
         Return form
@@ -67,6 +67,22 @@ Public Module FormDriver
         Assert.False(about.Visible)
         Return shown
     End Function
+
+    ''' <summary>
+    ''' Runs the action with a makecab.exe first on PATH that fails and makes no cabinet.
+    ''' </summary>
+    Public Sub WithFailingMakecab(ByVal action As Action)
+        Dim makecab As String = Path.Combine(NewFolder(), "makecab.exe")
+        File.WriteAllText(makecab, "#!/bin/sh" + vbLf + "exit 1" + vbLf)
+        Process.Start("chmod", "+x """ + makecab + """").WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Path.GetDirectoryName(makecab) + ":" + oldPath)
+        Try
+            action()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
+    End Sub
 
     Public Function NewFolder() As String
         Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName

@@ -112,12 +112,13 @@ Public Class PackagerApplicationForm
         End If
     End Sub
 
-    Private Sub CopyTempToResult()
-        ' Copy errors are swallowed here. The caller reports failure when the target file is
-        ' missing.
+    Private Function CopyTempToResult() As Boolean
+        ' Copy errors are not raised here. The result tells the caller whether the new cabinet
+        ' reached the target, since an old file of that name may still be there.
         On Error Resume Next
         FileIO.FileSystem.CopyFile(m_strTempPath & "\Result.cab", SelectCAB_Textbox.Text, True)
-    End Sub
+        Return Err.Number = 0
+    End Function
 
     'Create Package button handler
     Private Sub CreatePackage_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreatePackage_Button.Click
@@ -146,7 +147,7 @@ Public Class PackagerApplicationForm
 
             'Copy back the deliverable cab file to the desired location and name
             'Switch back to current directory
-            CopyTempToResult()
+            Dim bCopied As Boolean = CopyTempToResult()
             ' This must run after CopyTempToResult, because it deletes Result.cab from the temp
             ' folder.
             RemoveTemporaryFiles()
@@ -154,9 +155,8 @@ Public Class PackagerApplicationForm
             System.IO.Directory.SetCurrentDirectory(m_strCurrentPath)
 
             'Display results to user
-            If My.Computer.FileSystem.FileExists(SelectCAB_Textbox.Text) Then
-                ' Success is judged only by whether the target file exists, because
-                ' CopyTempToResult ignores copy errors.
+            If bCopied Then
+                ' Success is judged by the copy itself: a file left from before does not count.
                 MsgBox(My.Resources.PackagerApplicationStrings.CAB_file_successfully_created, MsgBoxStyle.Information, My.Resources.PackagerApplicationStrings.SUCCESS)
             Else
                 MsgBox(My.Resources.PackagerApplicationStrings.CAB_file_was_not_created, MsgBoxStyle.Exclamation, My.Resources.PackagerApplicationStrings.FAILED)
@@ -428,13 +428,13 @@ Public Class PackagerApplicationForm
         Dim iValCount As Integer = 10
         Dim XMLStream As StreamWriter = New StreamWriter(m_strXML_Filename, False)
 
-        'Extract the file name from the path (required by XML)
-        strSrcSWF = ExtractFilename(SelectSWF_Textbox.Text)
-        strSrcBMp_Portrait = ExtractFilename(SelectPortraitBMP_Textbox.Text)
-        strSrcBMP_Landscape = ExtractFilename(SelectLandscapeBMP_Textbox.Text)
-        strSrcBMP_LargePortrait = ExtractFilename(SelectLargePortraitBMP_Textbox.Text)
-        strSrcBMP_LargeLandscape = ExtractFilename(SelectLargeLandscapeBMP_Textbox.Text)
-        strSrcMMIDLL = ExtractFilename(SelectMMIDLL_Textbox.Text)
+        'Extract the file name from the path (required by XML), escaped for the XML's attributes
+        strSrcSWF = System.Security.SecurityElement.Escape(ExtractFilename(SelectSWF_Textbox.Text))
+        strSrcBMp_Portrait = System.Security.SecurityElement.Escape(ExtractFilename(SelectPortraitBMP_Textbox.Text))
+        strSrcBMP_Landscape = System.Security.SecurityElement.Escape(ExtractFilename(SelectLandscapeBMP_Textbox.Text))
+        strSrcBMP_LargePortrait = System.Security.SecurityElement.Escape(ExtractFilename(SelectLargePortraitBMP_Textbox.Text))
+        strSrcBMP_LargeLandscape = System.Security.SecurityElement.Escape(ExtractFilename(SelectLargeLandscapeBMP_Textbox.Text))
+        strSrcMMIDLL = System.Security.SecurityElement.Escape(ExtractFilename(SelectMMIDLL_Textbox.Text))
 
         'Start making the XML file
         UpdateStatus(My.Resources.PackagerApplicationStrings.Status_Started_creating_XML_file + "  " + m_strXML_Filename)
@@ -508,7 +508,7 @@ Public Class PackagerApplicationForm
         XMLStream.WriteLine("<characteristic type=""HKLM\Software\SonyEricsson\PanelManager\Panels\" + SelectAppName_Textbox.Text + """>")
         XMLStream.WriteLine("<parm name=""Name"" value=""" + SelectAppName_Textbox.Text + """ datatype=""string"" />")
         If SelectAppDescription_Textbox.Text <> "" Then
-            XMLStream.WriteLine("<parm name=""Desc"" value=""" + SelectAppDescription_Textbox.Text + """ datatype=""string"" />")
+            XMLStream.WriteLine("<parm name=""Desc"" value=""" + System.Security.SecurityElement.Escape(SelectAppDescription_Textbox.Text) + """ datatype=""string"" />")
         End If
         XMLStream.WriteLine("<parm name=""DLL"" value=""%CE1%\Flash Panels\FlashPanel.dll"" datatype=""string"" translation=""install"" />")
         XMLStream.WriteLine("<parm name=""SWF_FILE"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcSWF + """ datatype=""string"" translation=""install"" />")

@@ -60,16 +60,19 @@ Public Class FlashPanelizerToolTests
 
     <Fact>
     Public Sub CustomModePacksTheDllAndNoneModeNamesNone()
-        Dim dll As String = Path.Combine(NewFolder(), "Keys.dll")
+        Dim dll As String = Path.Combine(NewFolder(), "Keys&Pad.dll")
         File.WriteAllText(dll, "MMI")
         Using form As PackagerApplicationForm = OpenForm()
             form.rdoCustom.Checked = True
             Assert.True(form.SelectMMIDLL_Textbox.Enabled)
             form.SelectMMIDLL_Textbox.Text = dll
+            form.SelectAppDescription_Textbox.Text = "Tom & Jerry ""Classic"" <2>"
             Dim folder As String = CreatePackage(form)
             Assert.Contains("FLASHP~1.002", FileNames(folder))
             Assert.Equal("MMI", File.ReadAllText(folder + "/FLASHP~1.002"))
-            Assert.Equal("%CE1%\Panels\FlashDemo\Keys.dll", Parm(CheckedXml(folder), "MMI_DLL"))
+            Dim xml As XDocument = CheckedXml(folder)
+            Assert.Equal("%CE1%\Panels\FlashDemo\Keys&Pad.dll", Parm(xml, "MMI_DLL"))
+            Assert.Equal("Tom & Jerry ""Classic"" <2>", Parm(xml, "Desc"))
         End Using
         Using form As PackagerApplicationForm = OpenForm()
             form.rdoNone.Checked = True
@@ -118,13 +121,19 @@ Public Class FlashPanelizerToolTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Declining keeps the old CAB; agreeing when makecab makes none keeps it too and says so.
+    ''' </summary>
     <Fact>
-    Public Sub DecliningToOverwriteKeepsTheOldCab()
+    Public Sub OverwritingAsksAndKeepsTheOldCabWhenNoneIsMade()
         Using form As PackagerApplicationForm = OpenForm()
             Dim cab As String = Path.Combine(NewFolder(), "Panel.cab")
             File.WriteAllText(cab, "old")
             form.SelectCAB_Textbox.Text = cab
             Assert.Equal({Messages.Question_overwrite_CAB}, Answer(AddressOf form.CreatePackage_Button.PerformClick, DialogResult.No))
+            Assert.Equal("old", File.ReadAllText(cab))
+
+            WithFailingMakecab(Sub() Assert.Equal({Messages.Question_overwrite_CAB, Messages.CAB_file_was_not_created}, Answer(AddressOf form.CreatePackage_Button.PerformClick, DialogResult.Yes)))
             Assert.Equal("old", File.ReadAllText(cab))
         End Using
     End Sub

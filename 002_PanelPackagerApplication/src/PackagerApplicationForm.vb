@@ -210,15 +210,15 @@ Public Class PackagerApplicationForm
     End Sub
 
     ''' <summary>
-    ''' Copy errors are ignored here. The caller's FileExists check on the CAB path is the only
-    ''' report of the outcome.
+    ''' Copy errors are not raised here. The result tells the caller whether the new cabinet
+    ''' reached the CAB path, since an old file of that name may still be there.
     ''' </summary>
-    Private Sub CopyTempToResult()
+    Private Function CopyTempToResult() As Boolean
         On Error Resume Next
 
         FileSystem.CopyFile(m_strTempPath + "\Result.cab", SelectCAB_Textbox.Text, True)
-        Exit Sub
-    End Sub
+        Return Err.Number = 0
+    End Function
 
     ''' <summary>
     ''' The order matters. Validation also creates the temp folder. The DDF, XML, makecab and
@@ -243,10 +243,10 @@ Public Class PackagerApplicationForm
             MakeDDF_File()
             MakeXML_File()
             ShellToMakeCab()
-            CopyTempToResult()
+            Dim bCopied As Boolean = CopyTempToResult()
             RemoveTemporaryFiles()
             Directory.SetCurrentDirectory(m_strCurrentPath)
-            If My.Computer.FileSystem.FileExists(SelectCAB_Textbox.Text) Then
+            If bCopied Then
                 MsgBox(My.Resources.PackagerApplicationStrings.CAB_file_successfully_created, _
                        MsgBoxStyle.Information + MsgBoxStyle.OkOnly, _
                        My.Resources.PackagerApplicationStrings.SUCCESS)
@@ -314,8 +314,13 @@ Public Class PackagerApplicationForm
         UpdateStatus(My.Resources.PackagerApplicationStrings.Status_SearcingBMP)
 
         For Each strBMPName In My.Computer.FileSystem.GetFiles(strJARPath, FileIO.SearchOption.SearchTopLevelOnly, strFiles)
-            ' A .bmp or .png that GDI+ cannot load makes the Bitmap constructor throw.
-            bm = New Bitmap(strBMPName)
+            ' A .bmp or .png that GDI+ cannot load makes the Bitmap constructor throw; it is
+            ' passed over like an image of no panel size.
+            Try
+                bm = New Bitmap(strBMPName)
+            Catch ex As Exception
+                Continue For
+            End Try
 
             With bm
                 If (.Width = m_PortraitBMPWidth) And (.Height = m_PortraitBMPHeight) Then
@@ -504,8 +509,6 @@ Public Class PackagerApplicationForm
         Dim strCABFileExtension As String
 
         Dim tb As TextBox = SelectJAR_Textbox
-        ' Refreshes the MIDlet fields and the JAR URL used by the JAD checks below.
-        strJARPath = GetJARByJAD()
 
         ' Below lines trim all input value to Components, Name, Description, CAB
         SelectJAR_Textbox.Text = Trim(SelectJAR_Textbox.Text)
@@ -526,6 +529,10 @@ Public Class PackagerApplicationForm
         AddFullPath(SelectLargePortraitBMP_Textbox.Text)
         AddFullPath(SelectLargeLandscapeBMP_Textbox.Text)
         AddFullPath(SelectCAB_Textbox.Text)
+
+        ' Refreshes the MIDlet fields and the JAR URL used by the JAD checks below, from the
+        ' trimmed and completed JAD path.
+        strJARPath = GetJARByJAD()
 
         strCABFileExtension = SelectCAB_Textbox.Text.ToUpper
         ' Adds ".cab" unless the name already ends in .cab in any case, ends in a separator or
@@ -574,6 +581,8 @@ Public Class PackagerApplicationForm
         ElseIf Not My.Computer.FileSystem.FileExists(SelectLargeLandscapeBMP_Textbox.Text) Then
             strErrMsg = My.Resources.PackagerApplicationStrings.Error_Large_Landscape_BMP_file_not_found
             tb = SelectLargeLandscapeBMP_Textbox
+        ElseIf Not My.Computer.FileSystem.FileExists(m_strSetupDLL_Filename) Then
+            strErrMsg = My.Resources.PackagerApplicationStrings.Error_File_not_found + " " + m_strSetupDLL_Filename
         ElseIf Not SelectJAD_Textbox.Text.ToLower.EndsWith(".jad") Then
             strErrMsg = My.Resources.PackagerApplicationStrings.Error_Invalid_Extension
             tb = SelectJAD_Textbox
@@ -598,6 +607,10 @@ Public Class PackagerApplicationForm
 
             If (m_strMIDletName = "") Or (strJARPath = "") Then
                 strErrMsg = My.Resources.PackagerApplicationStrings.Error_Invalid_Java_JAD_file
+                tb = SelectJAD_Textbox
+            ElseIf ExtractFilename(m_strMIDletName) <> m_strMIDletName Then
+                ' The MIDlet name becomes one folder and one registry key, so \, / and : are refused.
+                strErrMsg = My.Resources.PackagerApplicationStrings.Error_Internal_folder_name_contains_invalid_characters
                 tb = SelectJAD_Textbox
             ElseIf ExtractFilename(strJARPath) <> ExtractFilename(SelectJAR_Textbox.Text) Then
                 strErrMsg = My.Resources.PackagerApplicationStrings.Error_Java_JAR_JAD_Different
@@ -800,14 +813,15 @@ Public Class PackagerApplicationForm
 
         Dim XMLStream As StreamWriter = New StreamWriter(m_strXML_Filename, False)
 
-        ' Get short filename for each components
+        ' Get short filename for each components, and the MIDlet name, escaped for the XML's attributes
         Dim strSetupDLL_Filename As String = ExtractFilename(m_strSetupDLL_Filename)
-        Dim strJAR_Filename As String = ExtractFilename(SelectJAR_Textbox.Text)
-        Dim strJAD_Filename As String = ExtractFilename(SelectJAD_Textbox.Text)
-        Dim strPortraitBMP_Filename As String = ExtractFilename(SelectPortraitBMP_Textbox.Text)
-        Dim strLandscapeBMP_Filename As String = ExtractFilename(SelectLandscapeBMP_Textbox.Text)
-        Dim strLargePortraitBMP_Filename As String = ExtractFilename(SelectLargePortraitBMP_Textbox.Text)
-        Dim strLargeLandscapeBMP_Filename As String = ExtractFilename(SelectLargeLandscapeBMP_Textbox.Text)
+        Dim strJAR_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectJAR_Textbox.Text))
+        Dim strJAD_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectJAD_Textbox.Text))
+        Dim strPortraitBMP_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectPortraitBMP_Textbox.Text))
+        Dim strLandscapeBMP_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectLandscapeBMP_Textbox.Text))
+        Dim strLargePortraitBMP_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectLargePortraitBMP_Textbox.Text))
+        Dim strLargeLandscapeBMP_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectLargeLandscapeBMP_Textbox.Text))
+        Dim strMIDletName As String = System.Security.SecurityElement.Escape(m_strMIDletName)
 
         UpdateStatus(My.Resources.PackagerApplicationStrings.Status_Started_creating_XML_file + "  " + m_strXML_Filename)
 
@@ -820,8 +834,8 @@ Public Class PackagerApplicationForm
         XMLStream.WriteLine("<parm name=""SetupDLL"" value=""1"" />")
         XMLStream.WriteLine("<parm name=""OSVersionMin"" value=""5.0"" />")
         XMLStream.WriteLine("<parm name=""OSVersionMax"" value=""6.99"" />")
-        XMLStream.WriteLine("<parm name=""AppName"" value=""" + SelectAppName_Textbox.Text + """ />")
-        XMLStream.WriteLine("<parm name=""InstallDir"" value=""%CE1%\Panels\" + m_strMIDletName + """ translation=""install"" />")
+        XMLStream.WriteLine("<parm name=""AppName"" value=""" + System.Security.SecurityElement.Escape(SelectAppName_Textbox.Text) + """ />")
+        XMLStream.WriteLine("<parm name=""InstallDir"" value=""%CE1%\Panels\" + strMIDletName + """ translation=""install"" />")
         XMLStream.WriteLine("<parm name=""NumDirs"" value=""1"" />")
         XMLStream.WriteLine("<parm name=""NumFiles"" value=""" & iFilesNum & """ />")
         XMLStream.WriteLine("<parm name=""NumRegKeys"" value=""1"" />")
@@ -875,19 +889,19 @@ Public Class PackagerApplicationForm
 
         XMLStream.WriteLine("<characteristic type=""Registry"">")
 
-        XMLStream.WriteLine("<characteristic type=""HKLM\Software\BraneNia\PanelManager\Panels\" + m_strMIDletName + """>")
+        XMLStream.WriteLine("<characteristic type=""HKLM\Software\BraneNia\PanelManager\Panels\" + strMIDletName + """>")
         XMLStream.WriteLine("<parm name="""" value=""0"" datatype=""integer"" />")
-        XMLStream.WriteLine("<parm name=""Name"" value=""" + m_strMIDletName + """ datatype=""string"" />")
+        XMLStream.WriteLine("<parm name=""Name"" value=""" + strMIDletName + """ datatype=""string"" />")
         If SelectAppDescription_Textbox.Text <> "" Then
-            XMLStream.WriteLine("<parm name=""Desc"" value=""" + SelectAppDescription_Textbox.Text + """ datatype=""string"" />")
+            XMLStream.WriteLine("<parm name=""Desc"" value=""" + System.Security.SecurityElement.Escape(SelectAppDescription_Textbox.Text) + """ datatype=""string"" />")
         End If
         XMLStream.WriteLine("<parm name=""DLL"" value=""%CE2%\JavaPanel.dll"" datatype=""string"" translation=""install"" />")
         ' These paths must agree with InstallDir above and with the file names used in
         ' FileOperation.
-        XMLStream.WriteLine("<parm name=""Landscape"" value=""%CE1%\Panels\" + m_strMIDletName + "\" + strLandscapeBMP_Filename + """ datatype=""string"" translation=""install"" />")
-        XMLStream.WriteLine("<parm name=""Portrait"" value=""%CE1%\Panels\" + m_strMIDletName + "\" + strPortraitBMP_Filename + """ datatype=""string"" translation=""install"" />")
-        XMLStream.WriteLine("<parm name=""LargeLandscape"" value=""%CE1%\Panels\" + m_strMIDletName + "\" + strLargeLandscapeBMP_Filename + """ datatype=""string"" translation=""install"" />")
-        XMLStream.WriteLine("<parm name=""LargePortrait"" value=""%CE1%\Panels\" + m_strMIDletName + "\" + strLargePortraitBMP_Filename + """ datatype=""string"" translation=""install"" />")
+        XMLStream.WriteLine("<parm name=""Landscape"" value=""%CE1%\Panels\" + strMIDletName + "\" + strLandscapeBMP_Filename + """ datatype=""string"" translation=""install"" />")
+        XMLStream.WriteLine("<parm name=""Portrait"" value=""%CE1%\Panels\" + strMIDletName + "\" + strPortraitBMP_Filename + """ datatype=""string"" translation=""install"" />")
+        XMLStream.WriteLine("<parm name=""LargeLandscape"" value=""%CE1%\Panels\" + strMIDletName + "\" + strLargeLandscapeBMP_Filename + """ datatype=""string"" translation=""install"" />")
+        XMLStream.WriteLine("<parm name=""LargePortrait"" value=""%CE1%\Panels\" + strMIDletName + "\" + strLargePortraitBMP_Filename + """ datatype=""string"" translation=""install"" />")
         XMLStream.WriteLine("<parm name=""RequiredVersion"" value=""200"" datatype=""integer"" />")
         XMLStream.WriteLine("<parm name=""Options"" value=""1"" datatype=""integer"" />")
         XMLStream.WriteLine("<parm name=""Flags"" value=""0"" datatype=""integer"" />")

@@ -45,9 +45,10 @@ Public Class JavaPanelizerToolTests
 
     <Fact>
     Public Sub CreatePackagePacksSetupDllAndTheComponentsUnderTheMidletName()
-        Dim folder As String = NewPanel(ValidJad("Clock"))
+        Dim folder As String = NewPanel(ValidJad("Tick & Tock"))
         Using form As PackagerApplicationForm = OpenForm()
             Fill(form, folder)
+            form.SelectAppDescription_Textbox.Text = "Say ""hi"" <now>"
             Assert.Equal({Messages.CAB_file_successfully_created}, Answer(AddressOf form.CreatePackage_Button.PerformClick))
             Dim cab As String = Unpack(folder + "/Panel.cab")
             Assert.Equal({"000setup.001", "000setup.999", "JAVAPNL1.002", "JAVAPNL1.003", "JAVAPNL1.004", "JAVAPNL1.005", "JAVAPNL1.006", "JAVAPNL1.007", "_setup.xml"}, FileNames(cab))
@@ -56,9 +57,11 @@ Public Class JavaPanelizerToolTests
             Assert.Equal(setup, File.ReadAllBytes(cab + "/000setup.999"))
             Assert.Equal(File.ReadAllBytes(folder + "/LargeLandscape.png"), File.ReadAllBytes(cab + "/JAVAPNL1.007"))
             Dim xml As XDocument = XDocument.Load(cab + "/_setup.xml")
-            Assert.Equal("%CE1%\Panels\Clock", Parm(xml, "InstallDir"))
-            Assert.EndsWith("\Panels\Clock", Characteristic(xml, "Registry").<characteristic>.@type)
-            Assert.Equal("Clock", Parm(xml, "Name"))
+            Assert.Equal("%CE1%\Panels\Tick & Tock", Parm(xml, "InstallDir"))
+            Assert.EndsWith("\Panels\Tick & Tock", Characteristic(xml, "Registry").<characteristic>.@type)
+            Assert.Equal("Tick & Tock", Parm(xml, "AppName"))
+            Assert.Equal("Tick & Tock", Parm(xml, "Name"))
+            Assert.Equal("Say ""hi"" <now>", Parm(xml, "Desc"))
             Dim sources As String() = ExtractSources(xml)
             Assert.Equal({"000setup.001", "JAVAPNL1.002", "JAVAPNL1.003", "JAVAPNL1.004", "JAVAPNL1.005", "JAVAPNL1.006", "JAVAPNL1.007"}, sources)
             Assert.Equal(CStr(sources.Length), Parm(xml, "NumFiles"))
@@ -68,8 +71,20 @@ Public Class JavaPanelizerToolTests
     End Sub
 
     <Fact>
+    Public Sub OverwritingWhenMakecabMakesNoCabKeepsTheOldOneAndSaysSo()
+        Dim folder As String = NewPanel(ValidJad("Clock"))
+        File.WriteAllText(folder + "/Panel.cab", "old")
+        Using form As PackagerApplicationForm = OpenForm()
+            Fill(form, folder)
+            WithFailingMakecab(Sub() Assert.Equal({Messages.Question_overwrite_CAB, Messages.CAB_file_was_not_created}, Answer(AddressOf form.CreatePackage_Button.PerformClick, DialogResult.Yes)))
+            Assert.Equal("old", File.ReadAllText(folder + "/Panel.cab"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReadingTheJadNamesThePanelAndAutoSelectsItsFiles()
         Dim folder As String = NewPanel(ValidJad("Clock"))
+        File.WriteAllText(folder + "/Notes.png", "not an image")
         Using form As PackagerApplicationForm = OpenForm()
             form.SelectJAD_Textbox.Focus()
             form.SelectJAD_Textbox.Text = folder + "/HelloWorld.jad"
@@ -98,8 +113,8 @@ Public Class JavaPanelizerToolTests
     End Sub
 
     ''' <summary>
-    ''' A JAD that the phone would refuse, or an image of the wrong size, shows its message and
-    ''' stops packaging before anything is written.
+    ''' A JAD that the phone would refuse, an image of the wrong size or no setup.dll in the start
+    ''' folder shows its message and stops packaging before anything is written.
     ''' </summary>
     <Theory>
     <InlineData("size")>
@@ -107,8 +122,11 @@ Public Class JavaPanelizerToolTests
     <InlineData("midlet2")>
     <InlineData("url")>
     <InlineData("image")>
+    <InlineData("name")>
+    <InlineData("setup")>
     Public Sub BadPanelsStopPackaging(ByVal fault As String)
         Dim jad As List(Of String) = ValidJad("Clock")
+        Dim start As String = Nothing
         Dim expected As String
         Select Case fault
             Case "size"
@@ -123,11 +141,17 @@ Public Class JavaPanelizerToolTests
             Case "url"
                 jad(3) = "MIDlet-Jar-URL: Clock.jar"
                 expected = Messages.Error_Java_JAR_JAD_Different
+            Case "name"
+                jad = ValidJad("Games/Clock")
+                expected = Messages.Error_Internal_folder_name_contains_invalid_characters
+            Case "setup"
+                start = NewFolder()
+                expected = Messages.Error_File_not_found + " " + start + "\setup.dll"
             Case Else
                 expected = Messages.Error_PortraitBMP_size_is_incorrect
         End Select
         Dim folder As String = NewPanel(jad)
-        Using form As PackagerApplicationForm = OpenForm()
+        Using form As PackagerApplicationForm = OpenForm(start)
             Fill(form, folder)
             If fault = "image" Then form.SelectPortraitBMP_Textbox.Text = folder + "/LargePortrait.png"
             Assert.Equal({expected}, Answer(AddressOf form.CreatePackage_Button.PerformClick))

@@ -415,7 +415,7 @@ Public Class PackagerApplicationForm
     Private Sub MakeXML_File()
         Dim strSrcSWF As String
         Dim strSrcBMP_Landscape As String
-        Dim strSrcBMp_Portrait As String
+        Dim strSrcBMP_Portrait As String
         Dim strSrcBMP_LargeLandscape As String
         Dim strSrcBMP_LargePortrait As String
         Dim strSrcMMIDLL As String
@@ -424,13 +424,13 @@ Public Class PackagerApplicationForm
         ' under the Registry characteristic: 10 are always written (Name, DLL, SWF_FILE, the four
         ' image paths, RequiredVersion, Options, Locked). So any added or removed parm or file has
         ' to change these counts too.
-        Dim iKeyCount As Integer = 5
+        Dim iFileCount As Integer = 5
         Dim iValCount As Integer = 10
         Dim XMLStream As StreamWriter = New StreamWriter(m_strXML_Filename, False)
 
         'Extract the file name from the path (required by XML), escaped for the XML's attributes
         strSrcSWF = System.Security.SecurityElement.Escape(ExtractFilename(SelectSWF_Textbox.Text))
-        strSrcBMp_Portrait = System.Security.SecurityElement.Escape(ExtractFilename(SelectPortraitBMP_Textbox.Text))
+        strSrcBMP_Portrait = System.Security.SecurityElement.Escape(ExtractFilename(SelectPortraitBMP_Textbox.Text))
         strSrcBMP_Landscape = System.Security.SecurityElement.Escape(ExtractFilename(SelectLandscapeBMP_Textbox.Text))
         strSrcBMP_LargePortrait = System.Security.SecurityElement.Escape(ExtractFilename(SelectLargePortraitBMP_Textbox.Text))
         strSrcBMP_LargeLandscape = System.Security.SecurityElement.Escape(ExtractFilename(SelectLargeLandscapeBMP_Textbox.Text))
@@ -443,7 +443,7 @@ Public Class PackagerApplicationForm
         If rdoSemcApi.Checked Then
             iValCount = iValCount + 1
         ElseIf rdoCustom.Checked And SelectMMIDLL_Textbox.Text <> "" Then
-            iKeyCount = iKeyCount + 1
+            iFileCount = iFileCount + 1
             iValCount = iValCount + 1
         End If
         If SelectAppDescription_Textbox.Text <> "" Then
@@ -459,7 +459,7 @@ Public Class PackagerApplicationForm
         XMLStream.WriteLine("<parm name=""BuildNumberMax"" value=""-536870912"" />")
         XMLStream.WriteLine("<parm name=""AppName"" value=""" + SelectAppName_Textbox.Text + """ />")
         XMLStream.WriteLine("<parm name=""NumDirs"" value=""1"" />")
-        XMLStream.WriteLine("<parm name=""NumFiles"" value=""" + CStr(iKeyCount) + """ />")
+        XMLStream.WriteLine("<parm name=""NumFiles"" value=""" + CStr(iFileCount) + """ />")
         XMLStream.WriteLine("<parm name=""NumRegKeys"" value=""1"" />")
         XMLStream.WriteLine("<parm name=""NumRegVals"" value=""" + CStr(iValCount) + """ />")
         XMLStream.WriteLine("<parm name=""NumShortcuts"" value=""0"" />")
@@ -482,7 +482,7 @@ Public Class PackagerApplicationForm
             XMLStream.WriteLine("</characteristic>")
             XMLStream.WriteLine("</characteristic>")
         End If
-        XMLStream.WriteLine("<characteristic type=""" + strSrcBMp_Portrait + """ translation=""install"">")
+        XMLStream.WriteLine("<characteristic type=""" + strSrcBMP_Portrait + """ translation=""install"">")
         XMLStream.WriteLine("<characteristic type=""Extract"">")
         XMLStream.WriteLine("<parm name=""Source"" value=""FLASHP~1.003"" />")
         XMLStream.WriteLine("</characteristic>")
@@ -519,7 +519,7 @@ Public Class PackagerApplicationForm
             XMLStream.WriteLine("<parm name=""MMI_DLL"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcMMIDLL + """ datatype=""string"" translation=""install"" />")
         End If
         XMLStream.WriteLine("<parm name=""Landscape"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcBMP_Landscape + """ datatype=""string"" translation=""install"" />")
-        XMLStream.WriteLine("<parm name=""Portrait"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcBMp_Portrait + """ datatype=""string"" translation=""install"" />")
+        XMLStream.WriteLine("<parm name=""Portrait"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcBMP_Portrait + """ datatype=""string"" translation=""install"" />")
         XMLStream.WriteLine("<parm name=""LargeLandscape"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcBMP_LargeLandscape + """ datatype=""string"" translation=""install"" />")
         XMLStream.WriteLine("<parm name=""LargePortrait"" value=""%CE1%\Panels\" + SelectAppName_Textbox.Text + "\" + strSrcBMP_LargePortrait + """ datatype=""string"" translation=""install"" />")
         XMLStream.WriteLine("<parm name=""RequiredVersion"" value=""200"" datatype=""integer"" />")
@@ -538,7 +538,6 @@ Public Class PackagerApplicationForm
         Dim strCommand As String
 
         'Show the command window for MAKECAB.EXE without giving it the focus
-        Const NotVisibleMode As Short = 4
         'Shell to MAKECAB.EXE and wait till it finishes 
         strCommand = "makecab.exe" + " /F " + """" + m_strDDF_Filename + """"
         UpdateStatus(My.Resources.PackagerApplicationStrings.Status_Started_creating_CAB_file)
@@ -546,7 +545,7 @@ Public Class PackagerApplicationForm
         ' Waiting for makecab to exit is required, so that Result.cab is complete before
         ' CopyTempToResult runs. makecab runs in the current directory, which is the temp folder,
         ' so the relative DDF name resolves there.
-        Shell(strCommand, NotVisibleMode, True)
+        Shell(strCommand, AppWinStyle.NormalNoFocus, True)
 
         UpdateStatus(My.Resources.PackagerApplicationStrings.Status_Finished_creating_CAB_file)
     End Sub

@@ -42,7 +42,7 @@ Partial Class PackagerApplicationForm
         Me.SelectLargePortraitBMP_Label = New System.Windows.Forms.Label
         Me.SelectLandscapeBMP_Label = New System.Windows.Forms.Label
         Me.SelectPortraitBMP_Label = New System.Windows.Forms.Label
-        Me.SelectSWF_Label = New System.Windows.Forms.Label
+        Me.SelectJAR_Label = New System.Windows.Forms.Label
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.SelectAppDescription_Textbox = New System.Windows.Forms.TextBox
         Me.SelectAppName_Textbox = New System.Windows.Forms.TextBox
@@ -83,7 +83,7 @@ Partial Class PackagerApplicationForm
         Me.GroupBox1.Controls.Add(Me.SelectLargePortraitBMP_Label)
         Me.GroupBox1.Controls.Add(Me.SelectLandscapeBMP_Label)
         Me.GroupBox1.Controls.Add(Me.SelectPortraitBMP_Label)
-        Me.GroupBox1.Controls.Add(Me.SelectSWF_Label)
+        Me.GroupBox1.Controls.Add(Me.SelectJAR_Label)
         Me.GroupBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GroupBox1.Location = New System.Drawing.Point(12, 2)
         Me.GroupBox1.Name = "GroupBox1"
@@ -266,15 +266,15 @@ Partial Class PackagerApplicationForm
         Me.SelectPortraitBMP_Label.TabIndex = 2
         Me.SelectPortraitBMP_Label.Text = "Portrait Image File:"
         '
-        'SelectSWF_Label
+        'SelectJAR_Label
         '
-        Me.SelectSWF_Label.AutoSize = True
-        Me.SelectSWF_Label.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.SelectSWF_Label.Location = New System.Drawing.Point(128, 67)
-        Me.SelectSWF_Label.Name = "SelectSWF_Label"
-        Me.SelectSWF_Label.Size = New System.Drawing.Size(61, 16)
-        Me.SelectSWF_Label.TabIndex = 0
-        Me.SelectSWF_Label.Text = "JAR File:"
+        Me.SelectJAR_Label.AutoSize = True
+        Me.SelectJAR_Label.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SelectJAR_Label.Location = New System.Drawing.Point(128, 67)
+        Me.SelectJAR_Label.Name = "SelectJAR_Label"
+        Me.SelectJAR_Label.Size = New System.Drawing.Size(61, 16)
+        Me.SelectJAR_Label.TabIndex = 0
+        Me.SelectJAR_Label.Text = "JAR File:"
         '
         'GroupBox2
         '
@@ -452,7 +452,7 @@ Partial Class PackagerApplicationForm
 
     End Sub
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents SelectSWF_Label As System.Windows.Forms.Label
+    Friend WithEvents SelectJAR_Label As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents SelectLargeLandscapeBMP_Label As System.Windows.Forms.Label
     Friend WithEvents SelectLargePortraitBMP_Label As System.Windows.Forms.Label

@@ -223,8 +223,8 @@ Public Class PackagerApplicationForm
     ''' <summary>
     ''' The order matters. Validation also creates the temp folder. The DDF, XML, makecab and
     ''' cleanup all use names relative to the current directory, so the working folder must be the
-    ''' temp folder from 681 until cleanup. The button stays disabled because the whole run blocks
-    ''' the UI thread.
+    ''' temp folder from the switch below until cleanup. The button stays disabled because the whole
+    ''' run blocks the UI thread.
     ''' </summary>
     Private Sub CreatePackage_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreatePackage_Button.Click
 
@@ -502,8 +502,8 @@ Public Class PackagerApplicationForm
     ''' Declining the overwrite prompt returns False with no message.
     ''' </summary>
     Private Function ValidateComponentNames() As Boolean
-        Dim bCancel As Object = False
-        Dim bExit As Object = False
+        Dim bCancel As Boolean = False
+        Dim bExit As Boolean = False
         Dim strErrMsg As String = ""
         Dim strJARPath As String
         Dim strCABFileExtension As String
@@ -723,7 +723,7 @@ Public Class PackagerApplicationForm
     End Function
 
     Private Function ValidateString(ByVal str As String) As Boolean
-        Dim bValid As Object = True
+        Dim bValid As Boolean = True
         Dim chararray As Char() = str.ToCharArray()
 
         For i As Integer = 0 To chararray.Length - 1
@@ -785,7 +785,6 @@ Public Class PackagerApplicationForm
         ' 000setup.999.
         DDFStream.WriteLine("""000setup.001"" 000setup.999")
 
-        ' Append specific group5
         DDFStream.WriteLine("""JAVAPNL1.002"" JAVAPNL1.002")
         DDFStream.WriteLine("""JAVAPNL1.003"" JAVAPNL1.003")
         DDFStream.WriteLine("""JAVAPNL1.004"" JAVAPNL1.004")
@@ -814,7 +813,6 @@ Public Class PackagerApplicationForm
         Dim XMLStream As StreamWriter = New StreamWriter(m_strXML_Filename, False)
 
         ' Get short filename for each components, and the MIDlet name, escaped for the XML's attributes
-        Dim strSetupDLL_Filename As String = ExtractFilename(m_strSetupDLL_Filename)
         Dim strJAR_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectJAR_Textbox.Text))
         Dim strJAD_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectJAD_Textbox.Text))
         Dim strPortraitBMP_Filename As String = System.Security.SecurityElement.Escape(ExtractFilename(SelectPortraitBMP_Textbox.Text))
